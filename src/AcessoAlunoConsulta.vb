@@ -86,6 +86,30 @@ Partial Public Class AcessoAlunoConsulta
 
     End Sub
 
+    Sub PreencheAcessosConsultaPorDescricao(ByVal vm As IAcessoAlunoConsultaVM, ByVal idAluno As Integer, ByVal matricula As Integer)
+        _idAluno = idAluno
+        _matricula = matricula
+        _podeVerDetalhe = vm.PodeVerDetalhe
+
+        Dim listaAcessos As List(Of DTOAcessoAlunoConsultaLogSimples) = vm.DaAcessoConsultaLog
+        If listaAcessos Is Nothing Then Exit Sub
+
+        ' One row per viewer description; each month cell keeps the dates it counts in its Tag,
+        ' which the cell click hands to the detail log.
+        For Each descricao In listaAcessos.Select(Function(x) x.DescricaoUtilizador).Distinct
+            Dim linha As Integer = dgAcessosAluno.Rows.Add()
+            dgAcessosAluno(dgvLegenda.Index, linha).Value = descricao
+
+            DaListaMeses.ToList.ForEach(
+                Sub(m)
+                    Dim filtrado As DateTime() = listaAcessos.Where(Function(x) x.DescricaoUtilizador = descricao AndAlso x.Data.Month = m.Value).Select(Function(x) x.Data).ToArray
+                    dgAcessosAluno(m.Key, linha).Value = filtrado.Length
+                    dgAcessosAluno(m.Key, linha).ToolTipText = If(filtrado.Any, GeraTextoToolTip(filtrado.Max), "")
+                    dgAcessosAluno(m.Key, linha).Tag = filtrado
+                End Sub)
+        Next
+    End Sub
+
 #End Region
 
     Private Sub dgAcessosAluno_CellClick(sender As Object, e As Gizmox.WebGUI.Forms.DataGridViewCellEventArgs) Handles dgAcessosAluno.CellClick

@@ -46,10 +46,10 @@ Partial Public Class JAcessoAlunoConsultaLog
 
       _rgpdService = New ControlsHidder(SQL.GetConnectionString([Shared].BdItem.Consulta))
       _rgpdEntidadeUser = EnsinoBasico.RGPD_Helper.GetEntidadeUtilizador()
+      FillDG(idAluno, descricaoUtilizador, dataInicio, dataTermo)
       SetRGPD()
 
       SetStatus(Me, _permissaoAcesso)
-      FillDG(idAluno, descricaoUtilizador, dataInicio, dataTermo)
 
    End Sub
 
