@@ -135,9 +135,9 @@ Public Class MonitorizacaoAcessosConsultaVM
 
                 For Each desc In firstRow
 
-                    ' A date/type pair with no accesses yields Nothing, which becomes 0 in the
-                    ' Integer, so every row keeps the full column count.
-                    Dim acessos As Integer = dadosGrupoOrdenados.FirstOrDefault(Function(dados) dados.DescricaoUtilizador = desc.ToString AndAlso dados.Data = Data)?.Acessos
+                    ' A date/type pair with no accesses yields Nothing, which If turns into 0,
+                    ' so every row keeps the full column count.
+                    Dim acessos As Integer = If(dadosGrupoOrdenados.FirstOrDefault(Function(dados) dados.DescricaoUtilizador = desc.ToString AndAlso dados.Data = Data)?.Acessos, 0)
 
                     itensData.Add(acessos)
 

@@ -15,7 +15,7 @@ Namespace InovarMais.Core
         Function Tabela(connectionString As String, sql As String, ParamArray valores() As Object) As DataTable
             Using cn As New SqliteConnection(connectionString), cmd = Comando(cn, sql, valores)
                 Dim dt As New DataTable
-                dt.Load(cmd.ExecuteReader())
+                Call New SqliteDataAdapter(cmd).Fill(dt)
                 Return dt
             End Using
         End Function
