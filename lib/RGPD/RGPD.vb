@@ -41,7 +41,7 @@ Namespace EnsinoBasico
 
         ''' <summary>True for a click outside the data cells: the header row or the row headers.</summary>
         Public Function SkipCellClick(dg As DataGridView, e As DataGridViewCellEventArgs) As Boolean
-            Return e.RowIndex < 0 OrElse e.ColumnIndex < 0 OrElse e.RowIndex >= dg.Rows.Count
+            Return e.RowIndex < 0 OrElse e.ColumnIndex < 0
         End Function
 
     End Module
