@@ -15,8 +15,12 @@ Namespace InovarServices.Consulta
 
         Private Const CHAVE_ENDPOINT As String = "EndpointLoginsFalhados"
 
+        Private Shared Function ConnectionString() As String
+            Return InovarMais.Core.SQL.GetConnectionString([Shared].BdItem.Consulta)
+        End Function
+
         Friend Shared Function Consulta(sql As String, ParamArray valores() As Object) As DataTable
-            Return BaseDados.Tabela(InovarMais.Core.SQL.GetConnectionString([Shared].BdItem.Consulta), sql, valores)
+            Return BaseDados.Tabela(ConnectionString(), sql, valores)
         End Function
 
         Public Function DaListaAcessosAluno(idAluno As Integer, ini As Date, fim As Date) As List(Of Date)
@@ -71,8 +75,7 @@ Namespace InovarServices.Consulta
         End Function
 
         Public Sub GuardaEnderecoLoginsFalhados(endereco As String)
-            BaseDados.Executa(InovarMais.Core.SQL.GetConnectionString([Shared].BdItem.Consulta),
-                              "INSERT OR REPLACE INTO configuracao (chave, valor) VALUES (@p0, @p1)", CHAVE_ENDPOINT, endereco)
+            BaseDados.Executa(ConnectionString(), "INSERT OR REPLACE INTO configuracao (chave, valor) VALUES (@p0, @p1)", CHAVE_ENDPOINT, endereco)
         End Sub
 
     End Class

@@ -64,10 +64,10 @@ Namespace RGPD_UI
     ''' <summary>Where the show button stands in the container.</summary>
     Public Class ButtonConfig
         Public Property Posicao As Point
-        Public Property Tamanho As Size
+        Public Property Altura As Integer
 
         Public Shared Function SmallLeftAligned(esquerda As Integer, topo As Integer) As ButtonConfig
-            Return New ButtonConfig With {.Posicao = New Point(esquerda, topo), .Tamanho = New Size(20, 20)}
+            Return New ButtonConfig With {.Posicao = New Point(esquerda, topo), .Altura = 20}
         End Function
     End Class
 
@@ -79,7 +79,6 @@ Namespace RGPD_UI
         Implements IDisposable
 
         Private ReadOnly _connectionString As String
-        Private _botao As Button
         Private _config As LogConfig
 
         Public Sub New(connectionString As String)
@@ -91,13 +90,13 @@ Namespace RGPD_UI
             conteudo.Visible = False
             If Not permissao Then Return
             _config = config
-            _botao = New Button With {.Text = "Mostrar", .Location = botaoConfig.Posicao, .Size = New Size(larguraBotao, botaoConfig.Tamanho.Height)}
-            AddHandler _botao.Click, Sub()
-                                         conteudo.Visible = True
-                                         _botao.Visible = False
-                                         RegistaLog(_botao, EventArgs.Empty)
-                                     End Sub
-            contentor.Controls.Add(_botao)
+            Dim botao As New Button With {.Text = "Mostrar", .Location = botaoConfig.Posicao, .Size = New Size(larguraBotao, botaoConfig.Altura)}
+            AddHandler botao.Click, Sub()
+                                        conteudo.Visible = True
+                                        botao.Visible = False
+                                        RegistaLog(botao, EventArgs.Empty)
+                                    End Sub
+            contentor.Controls.Add(botao)
             _config.Botoes.ForEach(Sub(b) AddHandler b.Click, AddressOf RegistaLog)
         End Sub
 
