@@ -7,7 +7,8 @@ Public Class MonitorizacaoAcessosConsulta
     Inherits UserControlBase
     ''' <summary>
     ''' Shared by every instance and keyed by each instance's GUID, which is also the id sent to the
-    ''' hosted chart page. Repeated populates overwrite the same entry.
+    ''' hosted chart page. Repeated populates overwrite the same entry, and disposing the instance
+    ''' removes it. Sessions share it, so it is read and written under SyncLock on the dictionary.
     ''' </summary>
     Public Shared GraphCacheAcessosConsulta As New Dictionary(Of String, GraphCache)
 
@@ -76,13 +77,14 @@ Public Class MonitorizacaoAcessosConsulta
         ''' <summary>
         ''' When the percentage column is sorted descending and the two percentages are equal, the
         ''' ano/app/turma tie-break result is negated. A non-zero percentage result is never negated
-        ''' here. Without percentage-first, percentage is only the last tie-breaker.
+        ''' here. Without percentage-first, percentage is only the last tie-breaker. The percentage is
+        ''' the class's PercentagemAcessosTurma unless Percentagem picks another one.
         ''' </summary>
-        Public Function CompareTo(Value As DadosTabelaAcessosPorTurma, Optional PercentagemPrimeiro As Boolean = False, Optional Inverte As Boolean = False) As Integer
+        Public Function CompareTo(Value As DadosTabelaAcessosPorTurma, Optional PercentagemPrimeiro As Boolean = False, Optional Inverte As Boolean = False, Optional Percentagem As Func(Of DadosTabelaAcessosPorTurma, Double) = Nothing) As Integer
             Dim compararAno As Integer = idAno.CompareTo(Value.idAno)
             Dim compararApp As Integer = appItem.CompareTo(Value.appItem)
             Dim compararTurma As Integer = String.Compare(nomeTurma, Value.nomeTurma)
-            Dim compararPercentagem As Integer = PercentagemAcessosTurma.CompareTo(Value.PercentagemAcessosTurma)
+            Dim compararPercentagem As Integer = If(Percentagem Is Nothing, PercentagemAcessosTurma.CompareTo(Value.PercentagemAcessosTurma), Percentagem(Me).CompareTo(Percentagem(Value)))
             Dim Retorno As Integer
 
             Dim inverter As Integer = 1
@@ -213,7 +215,9 @@ Public Class MonitorizacaoAcessosConsulta
             grafCache.DataSource.Add(ff)
         Next
 
-        GraphCacheAcessosConsulta(id) = grafCache
+        SyncLock GraphCacheAcessosConsulta
+            GraphCacheAcessosConsulta(id) = grafCache
+        End SyncLock
         CallAspPageBox(id, grafCache)
     End Sub
 
@@ -222,7 +226,9 @@ Public Class MonitorizacaoAcessosConsulta
         Dim id As String = GUID.ToString
         Dim grafCache As GraphCache = DaGraphCache()
         grafCache.DataSourceMultiSerie = dados
-        GraphCacheAcessosConsulta(id) = grafCache
+        SyncLock GraphCacheAcessosConsulta
+            GraphCacheAcessosConsulta(id) = grafCache
+        End SyncLock
         CallAspPageBox(id, grafCache)
     End Sub
 
@@ -290,11 +296,30 @@ Public Class MonitorizacaoAcessosConsulta
         Dim Value1 As DadosTabelaAcessosPorTurma = dgAcessosPorTurma.Rows(e.RowIndex1).Tag
         Dim Value2 As DadosTabelaAcessosPorTurma = dgAcessosPorTurma.Rows(e.RowIndex2).Tag
 
+        ' In multi-series mode each percentage column sorts by the share it shows.
+        Dim Percentagem As Func(Of DadosTabelaAcessosPorTurma, Double) = Nothing
+        If colEE.Visible Then
+            Select Case e.Column.Name
+                Case dgvPercentagem.Name
+                    Percentagem = Function(d) d.PercentagemTotaisAcessos.percentagemAcessoNativo
+                Case colEE.Name
+                    Percentagem = Function(d) d.PercentagemTotaisAcessos.percentagemAcessoEE
+                Case colAluno.Name
+                    Percentagem = Function(d) d.PercentagemTotaisAcessos.percentagemAcessoAluno
+            End Select
+        End If
+
         ' Every row's Tag must hold a DadosTabelaAcessosPorTurma, as set when the table is filled;
         ' Handled makes the grid use this result instead of comparing cell text.
-        e.SortResult = Value1.CompareTo(Value2, e.Column.Name = dgvPercentagem.Name, dgAcessosPorTurma.SortOrder = SortOrder.Descending)
+        e.SortResult = Value1.CompareTo(Value2, e.Column.Name = dgvPercentagem.Name OrElse Percentagem IsNot Nothing, dgAcessosPorTurma.SortOrder = SortOrder.Descending, Percentagem)
 
         e.Handled = True
+    End Sub
+
+    Private Sub MonitorizacaoAcessosConsulta_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        SyncLock GraphCacheAcessosConsulta
+            GraphCacheAcessosConsulta.Remove(GUID.ToString)
+        End SyncLock
     End Sub
 
     Private Sub btMostraTabela_Click(sender As Object, e As EventArgs) Handles btMostraTabela.Click

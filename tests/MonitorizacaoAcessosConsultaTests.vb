@@ -74,6 +74,21 @@ Public Class MonitorizacaoAcessosConsultaTests
     End Sub
 
     <Fact>
+    Public Sub Job5_GraficosDePaineisEmSimultaneoAteAoDispose()
+        Dim vm As New MonitorizacaoAcessosConsultaVM(2024, Inicio, Termo, True, True, True)
+        Dim antes = MonitorizacaoAcessosConsulta.GraphCacheAcessosConsulta.Count
+        Dim paineis = Enumerable.Range(0, 2000).Select(Function(i) New MonitorizacaoAcessosConsulta).ToArray()
+
+        Threading.Tasks.Parallel.ForEach(paineis, Sub(p)
+                                                      p.MostraGrafico("grafico.aspx", "id")
+                                                      p.PopulateForm(vm)
+                                                  End Sub)
+        Assert.Equal(antes + paineis.Length, MonitorizacaoAcessosConsulta.GraphCacheAcessosConsulta.Count)
+        Array.ForEach(paineis, Sub(p) p.Dispose())
+        Assert.Equal(antes, MonitorizacaoAcessosConsulta.GraphCacheAcessosConsulta.Count)
+    End Sub
+
+    <Fact>
     Public Sub Job5_InicioDepoisDoTermoRecusado()
         Dim e = Assert.Throws(Of ArgumentOutOfRangeException)(Function() New MonitorizacaoAcessosConsultaVM(2024, Termo, Inicio, True, True, True))
         Assert.StartsWith("A data de inicio não pode ser uma data futura à data de termo!", e.Message)
@@ -114,6 +129,19 @@ Public Class MonitorizacaoAcessosConsultaTests
         Assert.Equal({"EFA B", "12.º R", "7.º A", "7.º B", "10.º P"}, Turmas(painel))
         dg.ClickCell(painel.dgvPercentagem.Index, -1)
         Assert.Equal({"10.º P", "7.º A", "7.º B", "EFA B", "12.º R"}, Turmas(painel))
+    End Sub
+
+    <Fact>
+    Public Sub Job7_MultiSerieOrdenaPelaPercentagemDaColuna()
+        Dim painel = NovoPainel(True)
+        Dim dg = painel.dgAcessosPorTurma
+
+        dg.ClickCell(painel.colEE.Index, -1)
+        Assert.Equal({"7.º B", "EFA B", "12.º R", "7.º A", "10.º P"}, Turmas(painel))
+        dg.ClickCell(painel.colAluno.Index, -1)
+        Assert.Equal({"7.º B", "10.º P", "EFA B", "12.º R", "7.º A"}, Turmas(painel))
+        dg.ClickCell(painel.dgvPercentagem.Index, -1)
+        Assert.Equal({"7.º A", "10.º P", "EFA B", "12.º R", "7.º B"}, Turmas(painel))
     End Sub
 
     <Fact>
