@@ -1,6 +1,6 @@
 Imports System.Security.Principal
 Imports System.Threading
-Imports Mono.Data.Sqlite
+Imports InovarMais.Core
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
@@ -14,7 +14,7 @@ Friend Module BaseDadosTeste
         Dim pasta = IO.Path.Combine(IO.Path.GetTempPath(), "consulta-" & Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(pasta)
         AppDomain.CurrentDomain.SetData("DataDirectory", pasta)
-        _connectionString = InovarMais.Core.SQL.GetConnectionString(InovarMais.Core.Shared.BdItem.Consulta)
+        _connectionString = SQL.GetConnectionString([Shared].BdItem.Consulta)
         Executa(IO.File.ReadAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "consulta.sql")))
         Form.OpenForms.Clear()
         Form.DownloadFolder = pasta
@@ -38,21 +38,11 @@ Friend Module BaseDadosTeste
     End Sub
 
     Function Linhas(sql As String) As DataTable
-        Using cn As New SqliteConnection(_connectionString)
-            Dim dt As New DataTable
-            Call New SqliteDataAdapter(sql, cn).Fill(dt)
-            Return dt
-        End Using
+        Return BaseDados.Tabela(_connectionString, sql)
     End Function
 
     Private Sub Executa(sql As String, ParamArray valores() As Object)
-        Using cn As New SqliteConnection(_connectionString), cmd As New SqliteCommand(sql, cn)
-            cn.Open()
-            For i = 0 To valores.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, If(valores(i), DBNull.Value))
-            Next
-            cmd.ExecuteNonQuery()
-        End Using
+        BaseDados.Executa(_connectionString, sql, valores)
     End Sub
 
     ''' <summary>The control and all below it.</summary>
