@@ -119,16 +119,16 @@ Partial Public Class AcessoAlunoConsulta
         ' Only cells whose Tag holds DateTime values open the log. The legend column is rejected
         ' before this because it holds text.
         If dgAcessosAluno.Rows(e.RowIndex).Cells(e.ColumnIndex).Tag Is Nothing Then Exit Sub
-        Dim listaDattAcessos As DateTime() = dgAcessosAluno.Rows(e.RowIndex).Cells(e.ColumnIndex).Tag
+        Dim listaDatasAcessos As DateTime() = dgAcessosAluno.Rows(e.RowIndex).Cells(e.ColumnIndex).Tag
 
-        If listaDattAcessos Is Nothing OrElse Not listaDattAcessos.Any Then Exit Sub
+        If listaDatasAcessos Is Nothing OrElse Not listaDatasAcessos.Any Then Exit Sub
 
         Dim textoDescricaoAcesso As String = dgAcessosAluno.Item(dgvLegenda.Index, e.RowIndex).Value.ToString
 
         Dim acessosConsulta As JAcessoAlunoConsultaLog = New JAcessoAlunoConsultaLog()
         ' The detail log covers whole days, from the earliest to the latest date stored in the
         ' clicked cell.
-        acessosConsulta.Populate(_podeVerDetalhe, _idAluno, _matricula, textoDescricaoAcesso, listaDattAcessos.Min.Date, listaDattAcessos.Max.Date)
+        acessosConsulta.Populate(_podeVerDetalhe, _idAluno, _matricula, textoDescricaoAcesso, listaDatasAcessos.Min.Date, listaDatasAcessos.Max.Date)
         acessosConsulta.ShowDialog()
 
     End Sub
@@ -138,9 +138,9 @@ Partial Public Class AcessoAlunoConsulta
         Dim texto As String = ""
 
         ' Returns an empty string when there is no date, so the cell shows no tooltip.
-        If Not dataUltimoAcesso.HasValue OrElse Not dataUltimoAcesso.HasValue Then Return texto
+        If Not dataUltimoAcesso.HasValue Then Return texto
 
-        texto = "Último acesso em: " & CDate(dataUltimoAcesso).Date.ToString("dd-MM-yyyy")
+        texto = "Último acesso em: " & dataUltimoAcesso.Value.Date.ToString("dd-MM-yyyy")
 
         Return texto
 

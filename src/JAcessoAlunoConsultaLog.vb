@@ -113,7 +113,7 @@ Partial Public Class JAcessoAlunoConsultaLog
    ''' <summary>
    ''' The service exists only if Populate got past the permission check.
    ''' </summary>
-   Private Sub J_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+   Private Sub JAcessoAlunoConsultaLog_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
       If _rgpdService IsNot Nothing Then
          _rgpdService.Dispose()
       End If
@@ -129,14 +129,13 @@ Partial Public Class JAcessoAlunoConsultaLog
 
       Dim dt As DataTable = dg.ToDataTableByHeaderText(False, Nothing)
 
-      Dim x As New PretyXLS2007()
+      Dim excel As New PretyXLS2007()
 
-      Dim MaxRowsByExcelFolha As Short = Short.MaxValue
-      x.AddShet(dt, 22, 9, "Folha1", False)
+      excel.AddShet(dt, 22, 9, "Folha1", False)
 
       ' For matricula 1234 this gives "AcessoAlunoConsulta_1234.xls".
-      Dim bufferName As String = String.Format("AcessoAlunoConsulta_{0}", If(String.IsNullOrWhiteSpace(matricula), "", matricula))
-      SendFile(x.AsByteArray(), InovarServices.Extensions.ReplaceInvalidFileNameChars(bufferName, "") & ".xls", [Shared].DownloadContentType.Excel)
+      Dim nomeFicheiro As String = String.Format("AcessoAlunoConsulta_{0}", matricula)
+      SendFile(excel.AsByteArray(), InovarServices.Extensions.ReplaceInvalidFileNameChars(nomeFicheiro, "") & ".xls", [Shared].DownloadContentType.Excel)
    End Sub
 
 End Class

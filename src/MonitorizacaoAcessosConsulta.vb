@@ -192,7 +192,7 @@ Public Class MonitorizacaoAcessosConsulta
         GC.Titutlo = "Nº acessos consulta"
         Return GC
     End Function
-    Private Sub CallAspPageBox(idGrafico As String, casheG As GraphCache)
+    Private Sub CallAspPageBox(idGrafico As String, grafCache As GraphCache)
 
         ' E.g. address "p.aspx", id parameter "id" and the default height give
         ' "p.aspx?id=<guid>&Altura=250".
@@ -211,8 +211,8 @@ Public Class MonitorizacaoAcessosConsulta
             Dim dicDados As New Dictionary(Of String, Double)
             dicDados(kvp.Key.ToString("yyyy-MM-dd")) = CDbl(kvp.Value)
 
-            Dim ff As New GraphCache.Info With {.SerieName = kvp.Key.ToString("yyyy-MM-dd"), .DicValues = dicDados}
-            grafCache.DataSource.Add(ff)
+            Dim serie As New GraphCache.Info With {.SerieName = kvp.Key.ToString("yyyy-MM-dd"), .DicValues = dicDados}
+            grafCache.DataSource.Add(serie)
         Next
 
         SyncLock GraphCacheAcessosConsulta

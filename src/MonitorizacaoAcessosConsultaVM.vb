@@ -64,13 +64,9 @@ Public Class MonitorizacaoAcessosConsultaVM
 
     Public Function DaDadosParaGrafico() As Dictionary(Of Date, Integer) Implements MonitorizacaoAcessosConsulta.IMonitorizacaoAcessosConsultaVM.DaDadosParaGrafico
 
-        Dim dadosGrafico As New Dictionary(Of Date, Integer)
-
-        Dim dadosGrupoOrdenado As New Dictionary(Of Date, Integer)
-
         ' Groups by calendar day with the time dropped, and counts log rows. The multi-series
         ' chart sums the Acessos field instead.
-        dadosGrupoOrdenado = _dadosAcessos.GroupBy(Function(x) x.Data.Date).ToDictionary(Function(k) k.Key.Date, Function(v) v.Count())
+        Dim dadosGrupoOrdenado = _dadosAcessos.GroupBy(Function(x) x.Data.Date).ToDictionary(Function(k) k.Key.Date, Function(v) v.Count())
 
         Return dadosGrupoOrdenado
 
