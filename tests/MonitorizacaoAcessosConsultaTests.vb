@@ -49,7 +49,7 @@ Public Class MonitorizacaoAcessosConsultaTests
     End Function
 
     <Fact>
-    Public Sub Job5_PercentagemTabelaPorTurmaEGrafico()
+    Public Sub PercentagemTabelaPorTurmaEGrafico()
         Dim painel = NovoPainel(False)
 
         Assert.Equal("Alunos matriculados, relativamente aos quais houve acessos: " & P(4 / 9), painel.lbPercAlunos.Text)
@@ -65,7 +65,7 @@ Public Class MonitorizacaoAcessosConsultaTests
     End Sub
 
     <Fact>
-    Public Sub Job5_SemMostraGraficoNaoHaDadosDoGrafico()
+    Public Sub SemMostraGraficoNaoHaDadosDoGrafico()
         Dim antes = MonitorizacaoAcessosConsulta.GraphCacheAcessosConsulta.Count
         Dim painel = NovoPainel(False, False)
 
@@ -74,7 +74,7 @@ Public Class MonitorizacaoAcessosConsultaTests
     End Sub
 
     <Fact>
-    Public Sub Job5_GraficosDePaineisEmSimultaneoAteAoDispose()
+    Public Sub GraficosDePaineisEmSimultaneoAteAoDispose()
         Dim vm As New MonitorizacaoAcessosConsultaVM(2024, Inicio, Termo, True, True, True)
         Dim antes = MonitorizacaoAcessosConsulta.GraphCacheAcessosConsulta.Count
         Dim paineis = Enumerable.Range(0, 2000).Select(Function(i) New MonitorizacaoAcessosConsulta).ToArray()
@@ -89,13 +89,13 @@ Public Class MonitorizacaoAcessosConsultaTests
     End Sub
 
     <Fact>
-    Public Sub Job5_InicioDepoisDoTermoRecusado()
+    Public Sub InicioDepoisDoTermoRecusado()
         Dim e = Assert.Throws(Of ArgumentOutOfRangeException)(Function() New MonitorizacaoAcessosConsultaVM(2024, Termo, Inicio, True, True, True))
         Assert.StartsWith("A data de inicio não pode ser uma data futura à data de termo!", e.Message)
     End Sub
 
     <Fact>
-    Public Sub Job6_SeriesPorViewerComZeroNoDiaSemEsseTipo()
+    Public Sub SeriesPorViewerComZeroNoDiaSemEsseTipo()
         Dim painel = NovoPainel(True)
 
         Assert.Equal({"['Data','Nativo','E.E','Aluno']", "[new Date('2024-10-03'),0,1,1]", "[new Date('2024-10-05'),1,1,0]", "[new Date('2024-10-31'),0,1,0]"},
@@ -110,14 +110,14 @@ Public Class MonitorizacaoAcessosConsultaTests
     <InlineData(True, False, False, "7.º A,7.º B,EFA B")>
     <InlineData(False, True, False, "7.º A,7.º B,10.º P")>
     <InlineData(False, False, True, "7.º A,7.º B,12.º R")>
-    Public Sub Job5_TiposDeCursoPelasOpcoes(temEFA As Boolean, temProfissional As Boolean, temRecorrente As Boolean, turmasEsperadas As String)
+    Public Sub TiposDeCursoPelasOpcoes(temEFA As Boolean, temProfissional As Boolean, temRecorrente As Boolean, turmasEsperadas As String)
         Dim vm As New MonitorizacaoAcessosConsultaVM(2024, Inicio, Termo, temEFA, temProfissional, temRecorrente)
 
         Assert.Equal(turmasEsperadas, String.Join(",", vm.DaListaAcessosPorTurmas().Select(Function(t) t.nomeTurma)))
     End Sub
 
     <Fact>
-    Public Sub Job7_OrdenaPelaColunaClicada()
+    Public Sub OrdenaPelaColunaClicada()
         Dim painel = NovoPainel(False)
         Dim dg = painel.dgAcessosPorTurma
 
@@ -132,7 +132,7 @@ Public Class MonitorizacaoAcessosConsultaTests
     End Sub
 
     <Fact>
-    Public Sub Job7_MultiSerieOrdenaPelaPercentagemDaColuna()
+    Public Sub MultiSerieOrdenaPelaPercentagemDaColuna()
         Dim painel = NovoPainel(True)
         Dim dg = painel.dgAcessosPorTurma
 
@@ -145,7 +145,7 @@ Public Class MonitorizacaoAcessosConsultaTests
     End Sub
 
     <Fact>
-    Public Sub Job7_CompareToDesempates()
+    Public Sub CompareToDesempates()
         Dim a As New Dados With {.idAno = 7, .appItem = AppItem.Regular, .nomeTurma = "A", .totalAlunosTurma = 2, .totalAcessosAlunosTurma = 1}
         Dim comparar = Function(b As Dados) a.CompareTo(b)
         Dim compararPercentagem = Function(b As Dados, inverte As Boolean) a.CompareTo(b, True, inverte)
@@ -161,7 +161,7 @@ Public Class MonitorizacaoAcessosConsultaTests
     End Sub
 
     <Fact>
-    Public Sub Job5_PercentagemDaTurmaETurmaVazia()
+    Public Sub PercentagemDaTurmaETurmaVazia()
         Dim turma As New Dados With {.totalAlunosTurma = 4, .totalAcessosAlunosTurma = 1, .totaisAcessos = New MonitorizacaoAcessosConsulta.TotaisAcessos With {.totalAcessoEE = 1}}
         Dim vazia As New Dados
 
@@ -173,7 +173,7 @@ Public Class MonitorizacaoAcessosConsultaTests
     End Sub
 
     <Fact>
-    Public Sub Job8_BotaoEscondeEMostraATabela()
+    Public Sub BotaoEscondeEMostraATabela()
         Dim painel = NovoPainel(False)
 
         painel.btMostraTabela.PerformClick()
@@ -183,7 +183,7 @@ Public Class MonitorizacaoAcessosConsultaTests
     End Sub
 
     <Fact>
-    Public Sub Job9_EnderecoGuardadoNoDialogoDeConfiguracao()
+    Public Sub EnderecoGuardadoNoDialogoDeConfiguracao()
         Dim painel = NovoPainel(False)
         Assert.Equal("Configurar consulta de logins falhados", painel.ToolTip1.GetToolTip(painel.btConfig))
 
@@ -198,7 +198,7 @@ Public Class MonitorizacaoAcessosConsultaTests
     End Sub
 
     <Fact>
-    Public Sub Job10_ModelosDoPainel()
+    Public Sub ModelosDoPainel()
         Dim painel As New MonitorizacaoAcessosConsulta
         painel.SetCustomTemplate("Etiqueta", "Tabela", "Recolher")
 
